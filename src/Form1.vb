@@ -116,7 +116,7 @@ Public Class Form1
         ' For this company code the string only enables the data-check menu and is passed to
         ' frmDataCheck. No loading is started.
         If VELRORO_COMPANY = "SOLVEVIO" Then
-            ControlDataConnectionString = "server=203.0.113.10;database=kontrole;uid=laisvas;Password=<password>;"
+            ControlDataConnectionString = PraejimoKontrole.Default.SolvevioControlDataConnectionString
         End If
 
         load_darb()

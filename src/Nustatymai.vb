@@ -46,7 +46,7 @@ Public Class Nustatymai
         Dim sql_workers As String
         sql_workers = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation  " &
                         "from uz_proj where uzid is null and isejimas<>'a' and proj_pavad <> ''"
-        Using SConn = New MySqlConnection(Form1.cn)
+        Using SConn = New MySqlConnection(Form1.ConnectionString)
             Using SCommand = New MySqlCommand(sql_workers, SConn)
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
@@ -80,7 +80,7 @@ Public Class Nustatymai
         sql_workers = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation " &
                         "from uz_proj inner join uz on uz.uzid=uz_proj.uzid " &
                         "where uz.del_date is null and sut_dt is not null and isejimas<>'a' and proj_pavad <> ''"
-        Using SConn = New MySqlConnection(Form1.cn)
+        Using SConn = New MySqlConnection(Form1.ConnectionString)
             Using SCommand = New MySqlCommand(sql_workers, SConn)
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
@@ -109,7 +109,7 @@ Public Class Nustatymai
         If chkShowArchive.Checked = True Then
             sql_workers = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation " &
                             "from uz_proj where isejimas='a' and iejimas='a' and proj_pavad <> ''"
-            Using SConn = New MySqlConnection(Form1.cn)
+            Using SConn = New MySqlConnection(Form1.ConnectionString)
                 Using SCommand = New MySqlCommand(sql_workers, SConn)
                     SConn.Open()
                     Using reader = SCommand.ExecuteReader
@@ -202,7 +202,7 @@ Public Class Nustatymai
         Else
             ' A new row gets no uzid, so after reload it appears with the objects.
             pslpt_sql = "INSERT INTO uz_proj (proj_pavad, iejimas, isejimas, proj_pavad_t, spec_poz,GPSCoords, GPSLatitude, GPSLongitude, Deviation) values(@proj_pavad, @iejimas, @isejimas, @proj_pavad_t, @spec_poz, @GPSCoords, @GPSLatitude, @GPSLongitude, @Deviation) "
-            Using SConn = New MySqlConnection(Form1.cn)
+            Using SConn = New MySqlConnection(Form1.ConnectionString)
                 Using SCommand = New MySqlCommand(pslpt_sql, SConn)
                     SCommand.Parameters.AddWithValue("@proj_pavad", Me.txtFullName.Text)
                     SCommand.Parameters.AddWithValue("@iejimas", Me.txtEntry.Text)
@@ -311,7 +311,7 @@ Public Class Nustatymai
         ' Archiving sets both isejimas and iejimas to 'a'. That pair is what the archive query in
         ' load_proj matches. The name is also rewritten from the text box.
         pslpt_sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='a', iejimas='a' WHERE proj_id='" & main_proj_id & "'"
-        Using SConn = New MySqlConnection(Form1.cn)
+        Using SConn = New MySqlConnection(Form1.ConnectionString)
             Using SCommand = New MySqlCommand(pslpt_sql, SConn)
                 SCommand.Parameters.AddWithValue("@proj_pavad", Me.txtFullName.Text)
                 SConn.Open()
@@ -329,7 +329,7 @@ Public Class Nustatymai
         ' Restoring clears entry and exit to ''. The row then shows again with the objects or
         ' projects, depending on uzid.
         pslpt_sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='', iejimas='' WHERE proj_id='" & main_proj_id & "'"
-        Using SConn = New MySqlConnection(Form1.cn)
+        Using SConn = New MySqlConnection(Form1.ConnectionString)
             Using SCommand = New MySqlCommand(pslpt_sql, SConn)
                 SCommand.Parameters.AddWithValue("@proj_pavad", Me.txtFullName.Text)
                 SConn.Open()

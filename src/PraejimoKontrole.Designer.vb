@@ -37,4 +37,16 @@ Friend NotInheritable Class PraejimoKontrole
             Me("DefaultLogFileName") = value
         End Set
     End Property
+    
+    <Global.System.Configuration.UserScopedSettingAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Configuration.DefaultSettingValueAttribute("server=203.0.113.10;database=kontrole;uid=laisvas;Password=<password>;")>  _
+    Public Property SolvevioControlDataConnectionString() As String
+        Get
+            Return CType(Me("SolvevioControlDataConnectionString"),String)
+        End Get
+        Set
+            Me("SolvevioControlDataConnectionString") = value
+        End Set
+    End Property
 End Class

@@ -1,0 +1,97 @@
+Namespace Global.Controls.Classes
+
+    ''' <summary>
+    ''' A grid column for HH:mm time text; a cell is edited with a time picker.
+    ''' </summary>
+    Public Class TimeColumn
+        Inherits DataGridViewColumn
+
+        Public Sub New()
+            MyBase.New(New TimeCell())
+        End Sub
+    End Class
+
+    Public Class TimeCell
+        Inherits DataGridViewTextBoxCell
+
+        Public Overrides ReadOnly Property EditType As Type
+            Get
+                Return GetType(TimeEditingControl)
+            End Get
+        End Property
+
+        Public Overrides Sub InitializeEditingControl(RowIndex As Integer, InitialFormattedValue As Object, CellStyle As DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(RowIndex, InitialFormattedValue, CellStyle)
+            Dim Picker As TimeEditingControl = CType(DataGridView.EditingControl, TimeEditingControl)
+            Dim Time As DateTime
+            If DateTime.TryParseExact(Convert.ToString(InitialFormattedValue), "HH:mm", Nothing, Globalization.DateTimeStyles.None, Time) Then
+                Picker.Value = DateTimePicker.MinimumDateTime.Date + Time.TimeOfDay
+            End If
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' The picker shown in a TimeCell while it is edited; its value goes back as HH:mm text.
+    ''' </summary>
+    Public Class TimeEditingControl
+        Inherits DateTimePicker
+        Implements IDataGridViewEditingControl
+
+        Public Sub New()
+            Format = DateTimePickerFormat.Custom
+            CustomFormat = "HH:mm"
+            ShowUpDown = True
+        End Sub
+
+        Public Property EditingControlDataGridView As DataGridView Implements IDataGridViewEditingControl.EditingControlDataGridView
+        Public Property EditingControlRowIndex As Integer Implements IDataGridViewEditingControl.EditingControlRowIndex
+        Public Property EditingControlValueChanged As Boolean Implements IDataGridViewEditingControl.EditingControlValueChanged
+
+        Public Property EditingControlFormattedValue As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
+            Get
+                Return Value.ToString("HH:mm")
+            End Get
+            Set(NewValue As Object)
+                Value = DateTimePicker.MinimumDateTime.Date + DateTime.ParseExact(CStr(NewValue), "HH:mm", Nothing).TimeOfDay
+            End Set
+        End Property
+
+        Public ReadOnly Property EditingPanelCursor As Cursor Implements IDataGridViewEditingControl.EditingPanelCursor
+            Get
+                Return MyBase.Cursor
+            End Get
+        End Property
+
+        Public ReadOnly Property RepositionEditingControlOnValueChange As Boolean Implements IDataGridViewEditingControl.RepositionEditingControlOnValueChange
+            Get
+                Return False
+            End Get
+        End Property
+
+        Public Function GetEditingControlFormattedValue(Context As DataGridViewDataErrorContexts) As Object Implements IDataGridViewEditingControl.GetEditingControlFormattedValue
+            Return EditingControlFormattedValue
+        End Function
+
+        Public Sub ApplyCellStyleToEditingControl(CellStyle As DataGridViewCellStyle) Implements IDataGridViewEditingControl.ApplyCellStyleToEditingControl
+            Font = CellStyle.Font
+        End Sub
+
+        Public Function EditingControlWantsInputKey(KeyData As Keys, DataGridViewWantsInputKey As Boolean) As Boolean Implements IDataGridViewEditingControl.EditingControlWantsInputKey
+            Select Case KeyData And Keys.KeyCode
+                Case Keys.Left, Keys.Right, Keys.Up, Keys.Down, Keys.Home, Keys.End
+                    Return True
+                Case Else
+                    Return Not DataGridViewWantsInputKey
+            End Select
+        End Function
+
+        Public Sub PrepareEditingControlForEdit(SelectAll As Boolean) Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
+        End Sub
+
+        Protected Overrides Sub OnValueChanged(e As EventArgs)
+            EditingControlValueChanged = True
+            EditingControlDataGridView?.NotifyCurrentCellDirty(True)
+            MyBase.OnValueChanged(e)
+        End Sub
+    End Class
+End Namespace
