@@ -39,7 +39,7 @@ Public MustInherit Class Harness
         Exec("insert into uz (uzid, sut_dt) values (1, '2020-01-01')")
         Exec("insert into uz_proj (proj_id, uzid, proj_pavad, proj_pavad_t, iejimas, isejimas) values (1, null, 'Objektas A', 'OA', '1', '2'), " &
              "(2, 1, 'Projektas B', 'PB', '', ''), (3, null, 'Senas objektas', 'SO', 'a', 'a')")
-        Registras.PraejimoKontrole.Default.ShowObjectsInMainWindow = False
+        Registras.PraejimoKontrole.Default.Reset()
         Registras.PraejimoKontrole.Default.SolvevioControlDataConnectionString = Kontrole
         Answerer.Start()
     End Sub
@@ -114,6 +114,13 @@ Public MustInherit Class Harness
     Protected Shared Function Column(Grid As DataGridView, Name As String) As String()
         Return Grid.Rows.Cast(Of DataGridViewRow)().Where(Function(Row) Not Row.IsNewRow).Select(Function(Row) Convert.ToString(Row.Cells(Name).Value)).ToArray()
     End Function
+
+    ''' <summary>
+    ''' Calls a window's own event handler, for the grid events that have no PerformClick.
+    ''' </summary>
+    Protected Shared Sub Raise(Window As Form, Handler As String, e As EventArgs)
+        Window.GetType().GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Window, {Window, e})
+    End Sub
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
         For Each Box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.GetType().Name = "MessageBoxForm").ToList()
