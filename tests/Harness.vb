@@ -30,7 +30,7 @@ Public MustInherit Class Harness
         Next
         Exec("drop table if exists darbo_pradzia")
         For Each Control In {W701s, Pk, Kontrole}
-            Exec("delete from sys_event_log", Control)
+            Exec("truncate table sys_event_log", Control)
         Next
         Exec("insert into pad_zodynas (padzid, pnam) values (1, 'Gamyba'), (2, 'Sandëlis')")
         Exec("insert into pad (paid, paid_v) values (1, 1), (2, 2)")
@@ -55,6 +55,11 @@ Public MustInherit Class Harness
             cn.Open()
             Call New MySqlCommand(SQL, cn).ExecuteNonQuery()
         End Using
+    End Sub
+
+    ''' <summary>A pass of today at Time in a control database.</summary>
+    Public Shared Sub ControlPass(ConnectionString As String, Time As String, Door As String, Card As String)
+        Exec(String.Format("insert into sys_event_log (c_event_date_time, c_door, c_card_uid) values (timestamp(curdate(), '{0}'), '{1}', '{2}')", Time, Door, Card), ConnectionString)
     End Sub
 
     Public Shared Function Rows(SQL As String, Optional ConnectionString As String = Nothing) As DataRowCollection

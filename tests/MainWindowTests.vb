@@ -115,15 +115,17 @@ Public Class MainWindowTests
     Public Sub LorderioStartCopiesNewEventsWithDecodedCards()
         ' No catalogue_login row: the company comes from the command line.
         Exec("insert into proj_valandos (proj_id, veiksmas, redagavimas) values (0, 'check', '1')")
-        For Each EventData In {"'07:00'), '1', '4660:22136'", "'08:00'), '1', '4660:22136'", "'17:00'), '2', '4660:22136'", "'09:00'), '1', ''", "'10:00'), '1', '1:2'"}
-            Exec("insert into sys_event_log (c_event_date_time, c_door, c_card_uid) values (timestamp(curdate(), " & EventData & ")", W701s)
-        Next
+        ControlPass(W701s, "07:00", "1", "4660:22136")
+        ControlPass(W701s, "08:00", "1", "4660:22136")
+        ControlPass(W701s, "17:00", "2", "4660:22136")
+        ControlPass(W701s, "09:00", "1", "")
+        ControlPass(W701s, "10:00", "1", "1:2")
 
         Start()
 
         Dim Copied = Rows("select darid, ifnull(nuo, iki) as laikas, veiksmas, redagavimas from proj_valandos where veiksmas <> 'check' order by workid")
         Assert.That(Copied.Cast(Of DataRow).Select(Function(Row) String.Join(" ", Row.ItemArray)), [Is].EqualTo({"2 08:00:00 1 2018915346", "2 17:00:00 2 2018915346", "0 10:00:00 1 33"}))
-        Assert.That(Rows("select redagavimas from proj_valandos where veiksmas = 'check'")(0)(0), [Is].EqualTo(Rows("select max(id) from sys_event_log", W701s)(0)(0).ToString()))
+        Assert.That(Rows("select redagavimas from proj_valandos where veiksmas = 'check'")(0)(0), [Is].EqualTo("5"))
     End Sub
 
     <Test>

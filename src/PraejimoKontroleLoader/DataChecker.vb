@@ -26,19 +26,18 @@ Namespace Global.PraejimoKontroleLoader
         ''' </summary>
         Public Shared Sub CheckData(ControlConnectionString As String, AIVAConnectionString As String, DateFrom As Date, DateTo As Date, ProgressChanged As ProgressChangedEventHandler, Completed As RunWorkerCompletedEventHandler)
             Worker = New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
-            AddHandler Worker.DoWork, Sub(sender, e)
-                                          e.Result = Check(ControlConnectionString, AIVAConnectionString, DateFrom, DateTo, CType(sender, BackgroundWorker), Nothing)
-                                          e.Cancel = CType(sender, BackgroundWorker).CancellationPending
-                                      End Sub
+            AddHandler Worker.DoWork, Sub(sender, e) e.Result = Check(ControlConnectionString, AIVAConnectionString, DateFrom, DateTo, CType(sender, BackgroundWorker), Nothing)
             AddHandler Worker.ProgressChanged, ProgressChanged
+            ' A cancelled check, or one that a newer check replaced, completes unseen.
             AddHandler Worker.RunWorkerCompleted, Sub(sender, e)
-                                                      If Not CType(sender, BackgroundWorker).CancellationPending Then Completed(sender, e)
+                                                      If sender Is Worker Then Completed(sender, e)
                                                   End Sub
             Worker.RunWorkerAsync()
         End Sub
 
         Public Shared Sub CancelCheck()
             If Worker IsNot Nothing Then Worker.CancelAsync()
+            Worker = Nothing
         End Sub
 
         ''' <summary>
