@@ -85,7 +85,7 @@ Public Class frmWorkTimes
         dtObjects.DefaultView.RowStateFilter = DataViewRowState.ModifiedCurrent
         For i = 0 To dtObjects.DefaultView.Count - 1
             Dim reader As DataTable = ReadData(String.Format("select * from darbo_pradzia where objekto_tipas = '{0}' and objekto_id = '{1}' ",
-                                  cmbObjectsType.SelectedValue,
+                                  PrevObjectType,
                                   dtObjects.DefaultView(i).Row("objekto_id")), "Result")
             Dim sql As String
             ' No stored row for this object yet, so insert; otherwise update it.
@@ -93,7 +93,7 @@ Public Class frmWorkTimes
                 ' The query returns 'N/A' for missing recipients, so that text is stored as an
                 ' empty string.
                 sql = String.Format("insert into darbo_pradzia (objekto_tipas,objekto_id, pradzia, leistinas_velavimas, gavejai) values('{0}','{1}','{2}','{3}','{4}')",
-                    cmbObjectsType.SelectedValue,
+                    PrevObjectType,
                                     dtObjects.DefaultView(i).Row("objekto_id"),
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("pradzia").ToString()),
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("leistinas_velavimas").ToString()),
@@ -104,7 +104,7 @@ Public Class frmWorkTimes
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("pradzia").ToString()),
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("leistinas_velavimas").ToString()),
                                     MySqlHelper.EscapeString(IIf(CType(dtObjects.DefaultView(i).Row("gavejai"), String) = "N/A", "", dtObjects.DefaultView(i).Row("gavejai")).ToString()),
-                                    cmbObjectsType.SelectedValue,
+                                    PrevObjectType,
                                     dtObjects.DefaultView(i).Row("objekto_id")
                                     )
             End If
@@ -136,6 +136,7 @@ Public Class frmWorkTimes
                 End If
             End If
             initObjects(CType(cmbObjectsType.SelectedValue, String))
+            PrevObjectType = CType(cmbObjectsType.SelectedValue, String)
             tsslRecords.Text = dtObjects.DefaultView.Count
         End If
     End Sub

@@ -11,8 +11,11 @@ Namespace Global.Controls.Classes
         End Sub
     End Class
 
+    ''' <summary>
+    ''' Shows its HH:mm text and hands editing to a TimeEditingControl.
+    ''' </summary>
     Public Class TimeCell
-        Inherits DataGridViewTextBoxCell
+        Inherits DataGridViewCell
 
         Public Overrides ReadOnly Property EditType As Type
             Get
@@ -20,13 +23,27 @@ Namespace Global.Controls.Classes
             End Get
         End Property
 
+        Public Overrides ReadOnly Property FormattedValueType As Type
+            Get
+                Return GetType(String)
+            End Get
+        End Property
+
         Public Overrides Sub InitializeEditingControl(RowIndex As Integer, InitialFormattedValue As Object, CellStyle As DataGridViewCellStyle)
             MyBase.InitializeEditingControl(RowIndex, InitialFormattedValue, CellStyle)
-            Dim Picker As TimeEditingControl = CType(DataGridView.EditingControl, TimeEditingControl)
             Dim Time As DateTime
             If DateTime.TryParseExact(Convert.ToString(InitialFormattedValue), "HH:mm", Nothing, Globalization.DateTimeStyles.None, Time) Then
-                Picker.Value = DateTimePicker.MinimumDateTime.Date + Time.TimeOfDay
+                CType(DataGridView.EditingControl, TimeEditingControl).Value = DateTimePicker.MinimumDateTime.Date + Time.TimeOfDay
             End If
+        End Sub
+
+        Protected Overrides Sub Paint(Graphics As Graphics, ClipBounds As Rectangle, CellBounds As Rectangle, RowIndex As Integer, CellState As DataGridViewElementStates, Value As Object, FormattedValue As Object, ErrorText As String, CellStyle As DataGridViewCellStyle, AdvancedBorderStyle As DataGridViewAdvancedBorderStyle, PaintParts As DataGridViewPaintParts)
+            Dim Selected As Boolean = (CellState And DataGridViewElementStates.Selected) <> 0
+            Using Back As New SolidBrush(If(Selected, CellStyle.SelectionBackColor, CellStyle.BackColor))
+                Graphics.FillRectangle(Back, CellBounds)
+            End Using
+            PaintBorder(Graphics, ClipBounds, CellBounds, CellStyle, AdvancedBorderStyle)
+            TextRenderer.DrawText(Graphics, Convert.ToString(FormattedValue), CellStyle.Font, CellBounds, If(Selected, CellStyle.SelectionForeColor, CellStyle.ForeColor), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
         End Sub
     End Class
 
