@@ -50,7 +50,7 @@ Public Class DataCheckTests
                     WaitFor(Function() Check.dgvData.DataSource IsNot Nothing)
                 End Sub)
 
-        Assert.That(Rows("select external_ref_pk from proj_valandos").Cast(Of DataRow).Select(Function(Row) Row(0)), [Is].EqualTo({1}))
+        Assert.That(Texts("select external_ref_pk from proj_valandos"), [Is].EqualTo({"1"}))
         Assert.That(Messages, [Is].EqualTo({":)"}))
     End Sub
 

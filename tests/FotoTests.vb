@@ -15,9 +15,7 @@ Public Class FotoTests
         Exec("update dar set nuotrauka = '" & Picture & "' where darid = 2")
         Exec("insert into proj_valandos (dat, proj_id, darid, nuo) values (curdate(), 1, 2, '08:00')")
         Dim Main As Form1 = Start("IXLARO")
-        Main.DateTimePicker1.Value = Date.Today
-        Main.DateTimePicker2.Value = Date.Today
-        Main.btnRefresh.PerformClick()
+        RefreshToday(Main)
         Main.dgv.CurrentCell = Main.dgv.Rows(0).Cells("nuotrauka")
 
         Raise(Main, "dgv_CellContentDoubleClick", New DataGridViewCellEventArgs(10, 0))

@@ -62,6 +62,11 @@ Public MustInherit Class Harness
         Exec(String.Format("insert into sys_event_log (c_event_date_time, c_door, c_card_uid) values (timestamp(curdate(), '{0}'), '{1}', '{2}')", Time, Door, Card), ConnectionString)
     End Sub
 
+    ''' <summary>The first column's values as text.</summary>
+    Public Shared Function Texts(SQL As String) As String()
+        Return Rows(SQL).Cast(Of DataRow).Select(Function(Row) Convert.ToString(Row(0))).ToArray()
+    End Function
+
     Public Shared Function Rows(SQL As String, Optional ConnectionString As String = Nothing) As DataRowCollection
         Dim Result As New DataTable()
         Using Adapter As New MySqlDataAdapter(SQL, If(ConnectionString, Register))
@@ -80,6 +85,15 @@ Public MustInherit Class Harness
         Application.DoEvents()
         Return Main
     End Function
+
+    ''' <summary>
+    ''' Refreshes the main window's pass list for today.
+    ''' </summary>
+    Protected Shared Sub RefreshToday(Main As Registras.Form1)
+        Main.DateTimePicker1.Value = Date.Today
+        Main.DateTimePicker2.Value = Date.Today
+        Main.btnRefresh.PerformClick()
+    End Sub
 
     ''' <summary>
     ''' Opens a modal window with Open and, once it shows, runs Work on it, then closes it.

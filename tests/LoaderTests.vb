@@ -7,7 +7,7 @@ Public Class LoaderTests
     Inherits Harness
 
     Private Shared Function Imported() As String()
-        Return Rows("select concat_ws(' ', external_ref_pk, proj_id, darid, ifnull(nuo, iki), veiksmas, redagavimas) from proj_valandos order by external_ref_pk").Cast(Of DataRow).Select(Function(Row) CStr(Row(0))).ToArray()
+        Return Texts("select concat_ws(' ', external_ref_pk, proj_id, darid, ifnull(nuo, iki), veiksmas, redagavimas) from proj_valandos order by external_ref_pk")
     End Function
 
     <Test>
@@ -19,9 +19,7 @@ Public Class LoaderTests
         Assert.That(Imported(), [Is].EqualTo({"1 2 2 08:00:00 1 2018915346", "2 2 2 17:00:00 2 2018915346"}))
 
         ControlPass(Pk, "12:00", "1", "1:2")
-        Main.DateTimePicker1.Value = Date.Today
-        Main.DateTimePicker2.Value = Date.Today
-        Main.btnRefresh.PerformClick()
+        RefreshToday(Main)
 
         Assert.That(Imported(), [Has].Length.EqualTo(3))
         Assert.That(Column(Main.dgv, "darbuot"), [Is].EqualTo({"33", "Petraitis Jonas", "Petraitis Jonas"}))

@@ -13,14 +13,6 @@ Public Class MainWindowTests
         Exec(String.Format("insert into proj_valandos (dat, proj_id, darid, {0}, poz, redagavimas) values ('{1}', {2}, {3}, '{4}', '{5}', '{6}')", Column, If(Day, Today), ProjectID, DarID, Time, Poz, Card))
     End Sub
 
-    Private Function Refreshed(Company As String) As Form1
-        Dim Main As Form1 = Start(Company)
-        Main.DateTimePicker1.Value = Date.Today
-        Main.DateTimePicker2.Value = Date.Today
-        Main.btnRefresh.PerformClick()
-        Return Main
-    End Function
-
     <Test>
     Public Sub RefreshListsPassesWithoutDuplicatesWithColoursNamesAndCounts()
         For Each Time In {"08:00", "08:01", "08:02", "08:03"}
@@ -33,9 +25,7 @@ Public Class MainWindowTests
         Pass(2, 0, "nuo", "08:00")
         Dim Main As Form1 = Start("IXLARO")
         Main.nudDupDiff.Value = 2
-        Main.DateTimePicker1.Value = Date.Today
-        Main.DateTimePicker2.Value = Date.Today
-        Main.btnRefresh.PerformClick()
+        RefreshToday(Main)
 
         ' Within 2 minutes of the last shown arrival, 08:01 and 08:02 are hidden.
         Assert.That(Column(Main.dgv, "laikas"), [Is].EqualTo({"08:00:00", "08:03:00", "17:00:00", "09:00:00"}))
@@ -52,9 +42,7 @@ Public Class MainWindowTests
         Pass(3, 1, "nuo", "08:10")
         Dim Main As Form1 = Start("IXLARO")
         Main.txtSearchFragment.Text = "Šimk"
-        Main.DateTimePicker1.Value = Date.Today
-        Main.DateTimePicker2.Value = Date.Today
-        Main.btnRefresh.PerformClick()
+        RefreshToday(Main)
 
         Assert.That(Column(Main.dgv, "darbuot"), [Is].EqualTo({"Šimkus Ona"}))
         Assert.That(Column(Main.dgv, "padal"), [Is].EqualTo({"Sandėlis"}))
@@ -75,7 +63,8 @@ Public Class MainWindowTests
     <Test>
     Public Sub MarkingRowChangesItsPassBetweenArrivalAndDeparture()
         Pass(2, 1, "nuo", "08:00")
-        Dim Main As Form1 = Refreshed("IXLARO")
+        Dim Main As Form1 = Start("IXLARO")
+        RefreshToday(Main)
         Main.dgv.CurrentCell = Main.dgv.Rows(0).Cells("laikas")
 
         Main.btnIsejo.PerformClick()
@@ -89,7 +78,8 @@ Public Class MainWindowTests
     <Test>
     Public Sub ExportWritesGridAsTabSeparatedText()
         Pass(2, 1, "nuo", "08:00")
-        Dim Main As Form1 = Refreshed("IXLARO")
+        Dim Main As Form1 = Start("IXLARO")
+        RefreshToday(Main)
         Answers.Enqueue(DialogResult.No)
 
         Main.Button2.PerformClick()
@@ -123,8 +113,7 @@ Public Class MainWindowTests
 
         Start()
 
-        Dim Copied = Rows("select darid, ifnull(nuo, iki) as laikas, veiksmas, redagavimas from proj_valandos where veiksmas <> 'check' order by workid")
-        Assert.That(Copied.Cast(Of DataRow).Select(Function(Row) String.Join(" ", Row.ItemArray)), [Is].EqualTo({"2 08:00:00 1 2018915346", "2 17:00:00 2 2018915346", "0 10:00:00 1 33"}))
+        Assert.That(Texts("select concat_ws(' ', darid, ifnull(nuo, iki), veiksmas, redagavimas) from proj_valandos where veiksmas <> 'check' order by workid"), [Is].EqualTo({"2 08:00:00 1 2018915346", "2 17:00:00 2 2018915346", "0 10:00:00 1 33"}))
         Assert.That(Rows("select redagavimas from proj_valandos where veiksmas = 'check'")(0)(0), [Is].EqualTo("5"))
     End Sub
 

@@ -20,7 +20,7 @@ Public Class WorkTimesTests
     End Function
 
     Private Shared Function Stored() As String()
-        Return Rows("select concat_ws('|', objekto_tipas, objekto_id, time_format(pradzia, '%H:%i'), time_format(leistinas_velavimas, '%H:%i'), gavejai) from darbo_pradzia order by objekto_id").Cast(Of DataRow).Select(Function(Row) CStr(Row(0))).ToArray()
+        Return Texts("select concat_ws('|', objekto_tipas, objekto_id, time_format(pradzia, '%H:%i'), time_format(leistinas_velavimas, '%H:%i'), gavejai) from darbo_pradzia order by objekto_id")
     End Function
 
     <Test>
