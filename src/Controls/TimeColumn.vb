@@ -38,7 +38,7 @@ Namespace Global.Controls.Classes
         End Sub
 
         Protected Overrides Sub Paint(Graphics As Graphics, ClipBounds As Rectangle, CellBounds As Rectangle, RowIndex As Integer, CellState As DataGridViewElementStates, Value As Object, FormattedValue As Object, ErrorText As String, CellStyle As DataGridViewCellStyle, AdvancedBorderStyle As DataGridViewAdvancedBorderStyle, PaintParts As DataGridViewPaintParts)
-            Dim Selected As Boolean = (CellState And DataGridViewElementStates.Selected) <> 0
+            Dim Selected As Boolean = (CellState And DataGridViewElementStates.Selected) <> 0 OrElse DataGridView.Rows(RowIndex).Selected
             Using Back As New SolidBrush(If(Selected, CellStyle.SelectionBackColor, CellStyle.BackColor))
                 Graphics.FillRectangle(Back, CellBounds)
             End Using
