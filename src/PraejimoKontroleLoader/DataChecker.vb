@@ -46,7 +46,7 @@ Namespace Global.PraejimoKontroleLoader
         ''' WorkerName, Arrived, for SOLVEVIO ProcessingTime, then RowType ('0' for a pass with its
         ''' register row) and RowColor.
         ''' </summary>
-        Friend Shared Function Check(ControlConnectionString As String, AIVAConnectionString As String, DateFrom As Date, DateTo As Date, Worker As BackgroundWorker, ProcessingTimes As Dictionary(Of Long, TimeSpan)) As DataTable
+        Friend Shared Function Check(ControlConnectionString As String, AIVAConnectionString As String, DateFrom As Date, DateTo As Date, Running As BackgroundWorker, ProcessingTimes As Dictionary(Of Long, TimeSpan)) As DataTable
             Dim Passes As DataTable = Loader.Read(ControlConnectionString, "select id, c_event_date_time, c_card_uid, c_door from sys_event_log where c_event_date_time between @From and @To order by id", "@From", DateFrom, "@To", DateTo)
             Dim Rows As DataTable = Loader.Read(AIVAConnectionString, "select workid, timestamp(dat, ifnull(nuo, iki)) as irasas, concat(ifnull(d_pav, ''), ' ', ifnull(d_var, '')) as vardas, nuo is not null as atejo, ifnull(external_ref_pk, 0) as external_ref_pk, ifnull(redagavimas, '') as redagavimas " &
                                                 "from proj_valandos left join dar on dar.darid = proj_valandos.darid where dat between date(@From) and date(@To) and ifnull(veiksmas, '') <> 'check' order by workid", "@From", DateFrom, "@To", DateTo)
@@ -75,7 +75,7 @@ Namespace Global.PraejimoKontroleLoader
 
             Dim Matched As New HashSet(Of DataRow)
             For i As Integer = 0 To Passes.Rows.Count - 1
-                If Worker IsNot Nothing AndAlso Worker.CancellationPending Then Return Nothing
+                If Running IsNot Nothing AndAlso Running.CancellationPending Then Return Nothing
                 Dim Pass As DataRow = Passes.Rows(i)
                 Dim Row As DataRow = Nothing
                 ByPass.TryGetValue(CLng(Pass("id")), Row)
@@ -88,16 +88,16 @@ Namespace Global.PraejimoKontroleLoader
                 If ProcessingTimes IsNot Nothing AndAlso Result.Columns.Contains("ProcessingTime") AndAlso ProcessingTimes.ContainsKey(CLng(Pass("id"))) Then
                     Line("ProcessingTime") = ProcessingTimes(CLng(Pass("id")))
                 End If
-                Worker?.ReportProgress(CInt((i + 1) * 100 / Passes.Rows.Count), "CHECK_CONTROL_DATA")
+                Running?.ReportProgress(CInt((i + 1) * 100 / Passes.Rows.Count), "CHECK_CONTROL_DATA")
             Next
 
             For i As Integer = 0 To Rows.Rows.Count - 1
-                If Worker IsNot Nothing AndAlso Worker.CancellationPending Then Return Nothing
+                If Running IsNot Nothing AndAlso Running.CancellationPending Then Return Nothing
                 Dim Row As DataRow = Rows.Rows(i)
                 If Not Matched.Contains(Row) Then
                     AddLine(Result, Row, If(CLng(Row("external_ref_pk")) <> 0, "4", If(CStr(Row("redagavimas")) = "", "2", "3")))
                 End If
-                Worker?.ReportProgress(CInt((i + 1) * 100 / Rows.Rows.Count), "CHECK_AIVA_DATA")
+                Running?.ReportProgress(CInt((i + 1) * 100 / Rows.Rows.Count), "CHECK_AIVA_DATA")
             Next
             Return Result
         End Function
