@@ -31,10 +31,7 @@ Namespace Global.Controls.Classes
 
         Public Overrides Sub InitializeEditingControl(RowIndex As Integer, InitialFormattedValue As Object, CellStyle As DataGridViewCellStyle)
             MyBase.InitializeEditingControl(RowIndex, InitialFormattedValue, CellStyle)
-            Dim Time As DateTime
-            If DateTime.TryParseExact(Convert.ToString(InitialFormattedValue), "HH:mm", Nothing, Globalization.DateTimeStyles.None, Time) Then
-                CType(DataGridView.EditingControl, TimeEditingControl).Value = DateTimePicker.MinimumDateTime.Date + Time.TimeOfDay
-            End If
+            CType(DataGridView.EditingControl, TimeEditingControl).EditingControlFormattedValue = InitialFormattedValue
         End Sub
 
         Protected Overrides Sub Paint(Graphics As Graphics, ClipBounds As Rectangle, CellBounds As Rectangle, RowIndex As Integer, CellState As DataGridViewElementStates, Value As Object, FormattedValue As Object, ErrorText As String, CellStyle As DataGridViewCellStyle, AdvancedBorderStyle As DataGridViewAdvancedBorderStyle, PaintParts As DataGridViewPaintParts)
@@ -69,7 +66,11 @@ Namespace Global.Controls.Classes
                 Return Value.ToString("HH:mm")
             End Get
             Set(NewValue As Object)
-                Value = DateTimePicker.MinimumDateTime.Date + DateTime.ParseExact(CStr(NewValue), "HH:mm", Nothing).TimeOfDay
+                ' Text that is no HH:mm time leaves the picker as it is.
+                Dim Time As DateTime
+                If DateTime.TryParseExact(Convert.ToString(NewValue), "HH:mm", Nothing, Globalization.DateTimeStyles.None, Time) Then
+                    Value = DateTimePicker.MinimumDateTime.Date + Time.TimeOfDay
+                End If
             End Set
         End Property
 
