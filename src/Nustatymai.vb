@@ -189,13 +189,13 @@ Public Class Nustatymai
         ' behaviour.
         If Me.btnSave.Text = "Atnaujinti" Then
             If redagavimas = True Then
-                pslpt_sql = "UPDATE uz_proj SET proj_pavad='" & SqlText(Me.txtFullName.Text) & "', isejimas='" & SqlText(Me.txtExit.Text) & "', iejimas='" & SqlText(Me.txtEntry.Text) & "', proj_pavad_t='" & SqlText(Me.txtTrump.Text) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
+                pslpt_sql = "UPDATE uz_proj SET proj_pavad='" & SqlText(DBStorage.RCharc(Me.txtFullName.Text)) & "', isejimas='" & SqlText(Me.txtExit.Text) & "', iejimas='" & SqlText(Me.txtEntry.Text) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
                 DBStorage.ExecuteAction(pslpt_sql)
             End If
 
             ' Project rows (Azure) keep their name, so this UPDATE leaves proj_pavad out.
             If redagavimas = False Then
-                pslpt_sql = "UPDATE uz_proj SET isejimas='" & SqlText(Me.txtExit.Text) & "', iejimas='" & SqlText(Me.txtEntry.Text) & "', proj_pavad_t='" & SqlText(Me.txtTrump.Text) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
+                pslpt_sql = "UPDATE uz_proj SET isejimas='" & SqlText(Me.txtExit.Text) & "', iejimas='" & SqlText(Me.txtEntry.Text) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
                 DBStorage.ExecuteAction(pslpt_sql)
             End If
             MessageBox.Show("Atnaujinta!", ":)", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -204,10 +204,10 @@ Public Class Nustatymai
             pslpt_sql = "INSERT INTO uz_proj (proj_pavad, iejimas, isejimas, proj_pavad_t, spec_poz,GPSCoords, GPSLatitude, GPSLongitude, Deviation) values(@proj_pavad, @iejimas, @isejimas, @proj_pavad_t, @spec_poz, @GPSCoords, @GPSLatitude, @GPSLongitude, @Deviation) "
             Using SConn = New MySqlConnection(Form1.ConnectionString)
                 Using SCommand = New MySqlCommand(pslpt_sql, SConn)
-                    SCommand.Parameters.AddWithValue("@proj_pavad", Me.txtFullName.Text)
+                    SCommand.Parameters.AddWithValue("@proj_pavad", DBStorage.RCharc(Me.txtFullName.Text))
                     SCommand.Parameters.AddWithValue("@iejimas", Me.txtEntry.Text)
                     SCommand.Parameters.AddWithValue("@isejimas", Me.txtExit.Text)
-                    SCommand.Parameters.AddWithValue("@proj_pavad_t", Me.txtTrump.Text)
+                    SCommand.Parameters.AddWithValue("@proj_pavad_t", DBStorage.RCharc(Me.txtTrump.Text))
                     SCommand.Parameters.AddWithValue("@spec_poz", checkrod)
                     SCommand.Parameters.AddWithValue("@GPSCoords", Me.txtGPSCoords.Text)
                     SCommand.Parameters.AddWithValue("@GPSLatitude", If(gpsLatitude, ""))
@@ -313,7 +313,7 @@ Public Class Nustatymai
         pslpt_sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='a', iejimas='a' WHERE proj_id='" & main_proj_id & "'"
         Using SConn = New MySqlConnection(Form1.ConnectionString)
             Using SCommand = New MySqlCommand(pslpt_sql, SConn)
-                SCommand.Parameters.AddWithValue("@proj_pavad", Me.txtFullName.Text)
+                SCommand.Parameters.AddWithValue("@proj_pavad", DBStorage.RCharc(Me.txtFullName.Text))
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
                 End Using
@@ -331,7 +331,7 @@ Public Class Nustatymai
         pslpt_sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='', iejimas='' WHERE proj_id='" & main_proj_id & "'"
         Using SConn = New MySqlConnection(Form1.ConnectionString)
             Using SCommand = New MySqlCommand(pslpt_sql, SConn)
-                SCommand.Parameters.AddWithValue("@proj_pavad", Me.txtFullName.Text)
+                SCommand.Parameters.AddWithValue("@proj_pavad", DBStorage.RCharc(Me.txtFullName.Text))
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
                 End Using

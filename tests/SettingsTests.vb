@@ -52,33 +52,35 @@ Public Class SettingsTests
     Public Sub UpdateRenamesObjectButKeepsProjectName()
         InSettings(Sub(Settings)
                        Pick(Settings, "Objektas A")
-                       Settings.txtFullName.Text = "Objektas C"
+                       Settings.txtFullName.Text = "Sandėlis Vilniuje"
                        Settings.txtEntry.Text = "7"
                        Settings.btnSave.PerformClick()
                        Pick(Settings, "Projektas B")
                        Assert.That(Settings.txtFullName.ReadOnly, [Is].True)
-                       Settings.txtTrump.Text = "PB2"
+                       Settings.txtTrump.Text = "PBĖ"
                        Settings.btnSave.PerformClick()
+                       Assert.That(Column(Settings.dg2, "proj"), Does.Contain("Sandėlis Vilniuje"))
                    End Sub)
 
-        Assert.That(Project(1), [Is].EqualTo("Objektas C 7 2 OA"))
-        Assert.That(Project(2), [Is].EqualTo("Projektas B   PB2"))
+        Assert.That(Project(1), [Is].EqualTo("Sandëlis Vilniuje 7 2 OA"))
+        Assert.That(Project(2), [Is].EqualTo("Projektas B   PBË"))
     End Sub
 
     <Test>
     Public Sub ArchiveAndRestoreMovePickedObject()
         Dim Archived As String = Nothing
+        Exec("update uz_proj set proj_pavad = 'Uþdarytas cechas' where proj_id = 1")
         InSettings(Sub(Settings)
-                       Pick(Settings, "Objektas A")
+                       Pick(Settings, "Uždarytas cechas")
                        Settings.btnArchyvas.PerformClick()
                        Archived = Project(1)
                        Settings.chkShowArchive.Checked = True
-                       Pick(Settings, "Objektas A")
+                       Pick(Settings, "Uždarytas cechas")
                        Settings.btnAach.PerformClick()
                    End Sub)
 
-        Assert.That(Archived, [Is].EqualTo("Objektas A a a OA"))
-        Assert.That(Project(1), [Is].EqualTo("Objektas A   OA"))
+        Assert.That(Archived, [Is].EqualTo("Uþdarytas cechas a a OA"))
+        Assert.That(Project(1), [Is].EqualTo("Uþdarytas cechas   OA"))
     End Sub
 
     <Test>
