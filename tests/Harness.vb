@@ -39,7 +39,11 @@ Public MustInherit Class Harness
         Exec("insert into uz (uzid, sut_dt) values (1, '2020-01-01')")
         Exec("insert into uz_proj (proj_id, uzid, proj_pavad, proj_pavad_t, iejimas, isejimas) values (1, null, 'Objektas A', 'OA', '1', '2'), " &
              "(2, 1, 'Projektas B', 'PB', '', ''), (3, null, 'Senas objektas', 'SO', 'a', 'a')")
-        Registras.PraejimoKontrole.Default.Reset()
+        ' The settings as at a first start, with no user.config: Reset would store the defaults.
+        For Each Config In IO.Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", IO.SearchOption.AllDirectories)
+            If IO.File.ReadAllText(Config).Contains("Registras.PraejimoKontrole") Then IO.File.Delete(Config)
+        Next
+        Registras.PraejimoKontrole.Default.Reload()
         Registras.PraejimoKontrole.Default.SolvevioControlDataConnectionString = Kontrole
         Answerer.Start()
     End Sub

@@ -89,5 +89,6 @@ Public Class SettingsTests
 
         PraejimoKontrole.Default.Reload()
         Assert.That(PraejimoKontrole.Default.ShowObjectsInMainWindow, [Is].True)
+        Assert.That(PraejimoKontrole.Default.DefaultLogFileName, [Is].EqualTo("PraejimoKontroleLog.txt"))
     End Sub
 End Class
