@@ -1,5 +1,6 @@
 ''' <summary>
 ''' Shows the photo of the pass row that was double-clicked in Form1; Form1.picName names the file.
+''' An empty name shows nothing, a name of no file the picture box's error image.
 ''' </summary>
 Public Class Foto
     Inherits Form
@@ -12,6 +13,6 @@ Public Class Foto
     End Sub
 
     Private Sub Foto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Picture.Image = Image.FromFile(Form1.picName)
+        Picture.ImageLocation = Form1.picName
     End Sub
 End Class
