@@ -81,6 +81,9 @@ Public Class frmWorkTimes
     End Sub
 
     Private Sub tsbSave_Click(sender As Object, e As EventArgs) Handles tsbSave.Click
+        ' A toolbar click leaves the grid in its cell and row edit, so both are ended first.
+        dgvObjects.EndEdit()
+        BindingContext(dgvObjects.DataSource).EndCurrentEdit()
         ' Only edited rows are in the view now, so the loop writes just those.
         dtObjects.DefaultView.RowStateFilter = DataViewRowState.ModifiedCurrent
         For i = 0 To dtObjects.DefaultView.Count - 1

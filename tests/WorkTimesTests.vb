@@ -56,11 +56,14 @@ Public Class WorkTimesTests
                         Times.btnEdit.PerformClick()
                         Times.txtSearch.Text = ""
                         Times.btnSearch.PerformClick()
-                        ' Objektas A's lateness through the time column's picker.
+                        ' Text that is no time typed into Projektas B's lateness and the cell left;
+                        ' Objektas A's typed and saved straight from its cell.
+                        Times.dgvObjects.CurrentCell = Times.dgvObjects.Rows(1).Cells("LateTime")
+                        Times.dgvObjects.BeginEdit(True)
+                        Times.dgvObjects.EditingControl.Text = "25:00"
                         Times.dgvObjects.CurrentCell = Times.dgvObjects.Rows(0).Cells("LateTime")
                         Times.dgvObjects.BeginEdit(True)
-                        CType(Times.dgvObjects.EditingControl, Controls.Classes.TimeEditingControl).Value = DateTimePicker.MinimumDateTime.Date.AddMinutes(30)
-                        Times.dgvObjects.EndEdit()
+                        Times.dgvObjects.EditingControl.Text = "0:30"
                         Times.tsbSave.PerformClick()
                     End Sub)
 
