@@ -200,8 +200,8 @@ Public Class Form1
         Vsql = ""
 
         ' Passes without a card UID are skipped. Date and time come back as separate text fields.
-        ' BETWEEN includes both boundary ids.
-        Vsql = "select date_format(c_event_date_time, '%Y-%m-%d') as datute, date_format(c_event_date_time, '%H:%i:%s') as laikas, c_door, c_card_uid from sys_event_log WHERE (id between @app and @pab) and c_card_uid <> ''"
+        ' The last handled id is left out; the new highest id is included.
+        Vsql = "select date_format(c_event_date_time, '%Y-%m-%d') as datute, date_format(c_event_date_time, '%H:%i:%s') as laikas, c_door, c_card_uid from sys_event_log WHERE (id > @app and id <= @pab) and c_card_uid <> ''"
 
         Using connection2 As New MySqlConnection(DatabaseConnectionString)
             Using cmd As New MySqlCommand(Vsql, connection2)
@@ -210,13 +210,13 @@ Public Class Form1
                 connection2.Open()
                 Using rdr As MySqlDataReader = cmd.ExecuteReader()
                     If rdr.Read Then
-                        While rdr.Read
+                        Do
                             x1 = Mid(rdr("datute").ToString(), 1, 10)
                             x2 = rdr("laikas").ToString()
                             x3 = rdr("c_door").ToString()
                             x4 = rdr("c_card_uid").ToString()
                             darb_tik(x4, x1, x2, x3)
-                        End While
+                        Loop While rdr.Read
                     End If
                 End Using
             End Using
@@ -228,16 +228,15 @@ Public Class Form1
         Dim dar As String = ""
 
         Dim red As String()
-        ' Each part is taken to give four hex digits. Hex adds no leading zeros, so a part below
-        ' 4096 yields shorter pieces and a different number. A UID without a colon throws at
-        ' red(1).
+        ' Each part is padded to four hex digits, so a part below 4096 keeps its leading zeros. A
+        ' UID without a colon throws at red(1).
         red = darb.Split(":"c)
         ' The card UID arrives as two decimal numbers split by a colon. Each becomes hex and the
         ' four bytes are laid out in reverse. Example "4660:22136": Hex gives "1234" and "5678",
         ' f4 becomes "78563412", which is 2018915346. That decimal text is matched against
         ' dar.dasm and stored in redagavimas.
-        Dim min1 As String = Hex(Convert.ToInt32(red(0).Trim))
-        Dim min2 As String = Hex(Convert.ToInt32(red(1).Trim))
+        Dim min1 As String = Hex(Convert.ToInt32(red(0).Trim)).PadLeft(4, "0"c)
+        Dim min2 As String = Hex(Convert.ToInt32(red(1).Trim)).PadLeft(4, "0"c)
         Dim f1 As String = Mid(min1, 1, 2)
         Dim f2 As String = Mid(min1, 3, 2)
         Dim f3 As String = Mid(min2, 1, 2)

@@ -22,7 +22,7 @@ Public Class LoaderTests
         RefreshToday(Main)
 
         Assert.That(Imported(), [Has].Length.EqualTo(3))
-        Assert.That(Column(Main.dgv, "darbuot"), [Is].EqualTo({"33", "Petraitis Jonas", "Petraitis Jonas"}))
+        Assert.That(Column(Main.dgv, "darbuot"), [Is].EqualTo({"33554688", "Petraitis Jonas", "Petraitis Jonas"}))
         Assert.That(Column(Main.dgv, "isejo"), [Is].EqualTo({"", "", "Išėjo"}))
     End Sub
 

@@ -103,17 +103,18 @@ Public Class MainWindowTests
 
     <Test>
     Public Sub LorderioStartCopiesNewEventsWithDecodedCards()
-        ' No catalogue_login row: the company comes from the command line.
-        Exec("insert into proj_valandos (proj_id, veiksmas, redagavimas) values (0, 'check', '1')")
+        ' No catalogue_login row: the company comes from the command line. Event 2, the last one
+        ' handled, has no card.
+        Exec("insert into proj_valandos (proj_id, veiksmas, redagavimas) values (0, 'check', '2')")
         ControlPass(W701s, "07:00", "1", "4660:22136")
+        ControlPass(W701s, "09:00", "1", "")
         ControlPass(W701s, "08:00", "1", "4660:22136")
         ControlPass(W701s, "17:00", "2", "4660:22136")
-        ControlPass(W701s, "09:00", "1", "")
         ControlPass(W701s, "10:00", "1", "1:2")
 
         Start()
 
-        Assert.That(Texts("select concat_ws(' ', darid, ifnull(nuo, iki), veiksmas, redagavimas) from proj_valandos where veiksmas <> 'check' order by workid"), [Is].EqualTo({"2 08:00:00 1 2018915346", "2 17:00:00 2 2018915346", "0 10:00:00 1 33"}))
+        Assert.That(Texts("select concat_ws(' ', darid, ifnull(nuo, iki), veiksmas, redagavimas) from proj_valandos where veiksmas <> 'check' order by workid"), [Is].EqualTo({"2 08:00:00 1 2018915346", "2 17:00:00 2 2018915346", "0 10:00:00 1 33554688"}))
         Assert.That(Rows("select redagavimas from proj_valandos where veiksmas = 'check'")(0)(0), [Is].EqualTo("5"))
     End Sub
 

@@ -39,8 +39,8 @@ Namespace Global.PraejimoKontroleLoader.DataClasses
             If Encoded Then
                 ' "4660:22136": the halves in hex, "1234" and "5678", give the bytes 78 56 34 12.
                 Dim Parts As String() = Card.Split(":"c)
-                Dim High As String = Hex(Convert.ToInt32(Parts(0).Trim))
-                Dim Low As String = Hex(Convert.ToInt32(Parts(1).Trim))
+                Dim High As String = Hex(Convert.ToInt32(Parts(0).Trim)).PadLeft(4, "0"c)
+                Dim Low As String = Hex(Convert.ToInt32(Parts(1).Trim)).PadLeft(4, "0"c)
                 Card = Convert.ToInt64(Mid(Low, 3, 2) & Mid(Low, 1, 2) & Mid(High, 3, 2) & Mid(High, 1, 2), 16).ToString()
             End If
             Workers.DefaultView.RowFilter = String.Format("dasm = '{0}'", Card.Replace("'", "''"))
