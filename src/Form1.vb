@@ -814,8 +814,8 @@ Public Class Form1
     Private Sub dgv_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv.CellContentDoubleClick
         Dim frm As New Foto()
 
-        ' Rows from the absent list have no nuotrauka, so ToString throws on them.
-        picName = dgv.Rows(dgv.CurrentRow.Index).Cells("nuotrauka").Value.ToString()
+        ' Rows from the absent list have no nuotrauka; they open an empty window.
+        picName = Convert.ToString(dgv.Rows(dgv.CurrentRow.Index).Cells("nuotrauka").Value)
         frm.Show()
     End Sub
 
@@ -909,7 +909,8 @@ Public Class Form1
     ''' </summary>
     Private Sub UpdateInOut(ByVal Input As Boolean)
         Dim id As String = ""
-        Dim laikas As String = dgv.Rows(dgv.SelectedCells(0).RowIndex).Cells("laikas").Value.ToString
+        If Me.dgv.SelectedCells.Count = 0 Then Exit Sub
+        Dim laikas As String = Convert.ToString(dgv.Rows(dgv.SelectedCells(0).RowIndex).Cells("laikas").Value)
 
         If Me.dgv.SelectedCells.Count > 0 Then
             id = Me.dgv.Rows(dgv.SelectedCells(0).RowIndex).Tag

@@ -73,6 +73,14 @@ Public Class MainWindowTests
 
         Main.btnAtejo.PerformClick()
         Assert.That(Rows("select nuo, ifnull(iki, '-') as iki from proj_valandos")(0).ItemArray, [Is].EqualTo({New TimeSpan(8, 0, 0), "-"}))
+
+        ' An absent row changes just in the grid; with no cell picked nothing changes.
+        Main.CheckBox1.Checked = True
+        Main.dgv.CurrentCell = Main.dgv.Rows(0).Cells("darbuot")
+        Main.btnAtejo.PerformClick()
+        Main.dgv.ClearSelection()
+        Main.btnIsejo.PerformClick()
+        Assert.That(Column(Main.dgv, "veiksm"), [Is].EqualTo({"Atėjo"}))
     End Sub
 
     <Test>
