@@ -578,7 +578,7 @@ Public Class Form1
     End Sub
 
     Private Sub viso_a()
-        sql = "SELECT count(DISTINCT proj_valandos.darid) as atvyko FROM proj_valandos where dat between '" & DateTimePicker1.Value.ToShortDateString & "' and '" & DateTimePicker1.Value.ToShortDateString & "' and poz = '0'"
+        sql = "SELECT count(DISTINCT proj_valandos.darid) as atvyko FROM proj_valandos where dat between '" & DateTimePicker1.Value.ToString("yyyy-MM-dd") & "' and '" & DateTimePicker1.Value.ToString("yyyy-MM-dd") & "' and poz = '0'"
 
         Using cn As New MySqlConnection(Me.ConnectionString)
             Using cmd As New MySqlCommand(sql, cn)
@@ -596,7 +596,7 @@ Public Class Form1
 
     Private Sub viso_n()
         Dim sk As Integer
-        sql = "SELECT count(DISTINCT proj_valandos.darid) as neatvyko FROM proj_valandos where dat between '" & DateTimePicker1.Value.ToShortDateString & "' and '" & DateTimePicker1.Value.ToShortDateString & "' and poz <> '0'"
+        sql = "SELECT count(DISTINCT proj_valandos.darid) as neatvyko FROM proj_valandos where dat between '" & DateTimePicker1.Value.ToString("yyyy-MM-dd") & "' and '" & DateTimePicker1.Value.ToString("yyyy-MM-dd") & "' and poz <> '0'"
         Using cn As New MySqlConnection(Me.ConnectionString)
             Using cmd As New MySqlCommand(sql, cn)
                 cn.Open()
