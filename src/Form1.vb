@@ -667,6 +667,7 @@ Public Class Form1
                 maxWidth = newWidth
             End If
         Next
+        g.Dispose()
         senderComboBox.DropDownWidth = maxWidth
         Return False
 
