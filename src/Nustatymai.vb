@@ -119,7 +119,8 @@ Public Class Nustatymai
                             dg2.Rows.Item(dg2.Rows.Count - 2).Cells("proj").Value = Form1.charc(reader("proj_pavad"))
                             dg2.Rows.Item(dg2.Rows.Count - 2).Cells("pavad_t").Value = Form1.charc(reader("proj_pavad_t"))
                             ' Archived rows store 'a' in both columns, so "---" is shown instead.
-                            ' Selecting such a row copies "---" into the entry and exit boxes.
+                            ' Selecting such a row copies "---" into the entry and exit boxes, and
+                            ' the update writes it back as 'a'.
                             dg2.Rows.Item(dg2.Rows.Count - 2).Cells("iejimas").Value = "---"
                             dg2.Rows.Item(dg2.Rows.Count - 2).Cells("isejimas").Value = "---"
                             dg2.Rows.Item(dg2.Rows.Count - 2).Cells("proj_id").Value = reader("proj_id").ToString
@@ -189,7 +190,7 @@ Public Class Nustatymai
         ' behaviour.
         If Me.btnSave.Text = "Atnaujinti" Then
             If redagavimas = True Then
-                pslpt_sql = "UPDATE uz_proj SET proj_pavad='" & SqlText(DBStorage.RCharc(Me.txtFullName.Text)) & "', isejimas='" & SqlText(Me.txtExit.Text) & "', iejimas='" & SqlText(Me.txtEntry.Text) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
+                pslpt_sql = "UPDATE uz_proj SET proj_pavad='" & SqlText(DBStorage.RCharc(Me.txtFullName.Text)) & "', isejimas='" & SqlText(If(Me.txtExit.Text = "---", "a", Me.txtExit.Text)) & "', iejimas='" & SqlText(If(Me.txtEntry.Text = "---", "a", Me.txtEntry.Text)) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
                 DBStorage.ExecuteAction(pslpt_sql)
             End If
 
@@ -228,7 +229,8 @@ Public Class Nustatymai
         dg2.Enabled = True
         Me.Button2.Visible = False
 
-        ' The boxes are cleared but main_proj_id and redagavimas keep the last selection.
+        ' The boxes are cleared and no row is picked any more; redagavimas keeps the last selection.
+        main_proj_id = 0
         txtFullName.Text = ""
         txtEntry.Text = ""
         txtExit.Text = ""
@@ -286,6 +288,7 @@ Public Class Nustatymai
         ' The grid is disabled so a click cannot load another row and its id while a new entry is
         ' typed.
         dg2.Enabled = False
+        main_proj_id = 0
         txtFullName.Text = ""
         txtEntry.Text = ""
         txtExit.Text = ""
@@ -300,6 +303,7 @@ Public Class Nustatymai
         btnSave.Text = "Atnaujinti"
         dg2.Enabled = True
         Button2.Visible = False
+        main_proj_id = 0
         txtFullName.Text = ""
         txtEntry.Text = ""
         txtExit.Text = ""

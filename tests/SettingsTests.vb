@@ -60,6 +60,10 @@ Public Class SettingsTests
                        Settings.txtTrump.Text = "PBĖ"
                        Settings.btnSave.PerformClick()
                        Assert.That(Column(Settings.dg2, "proj"), Does.Contain("Sandėlis Vilniuje"))
+                       ' Typed after a save with no row picked: no row is updated.
+                       Settings.txtFullName.Text = "Klaida"
+                       Settings.txtEntry.Text = "9"
+                       Settings.btnSave.PerformClick()
                    End Sub)
 
         Assert.That(Project(1), [Is].EqualTo("Sandëlis Vilniuje 7 2 OA"))
@@ -67,8 +71,8 @@ Public Class SettingsTests
     End Sub
 
     <Test>
-    Public Sub ArchiveAndRestoreMovePickedObject()
-        Dim Archived As String = Nothing
+    Public Sub ArchiveUpdateAndRestoreMovePickedObject()
+        Dim Archived As String = Nothing, Updated As String = Nothing
         Exec("update uz_proj set proj_pavad = 'Uþdarytas cechas' where proj_id = 1")
         InSettings(Sub(Settings)
                        Pick(Settings, "Uždarytas cechas")
@@ -76,11 +80,16 @@ Public Class SettingsTests
                        Archived = Project(1)
                        Settings.chkShowArchive.Checked = True
                        Pick(Settings, "Uždarytas cechas")
+                       Settings.txtTrump.Text = "UC"
+                       Settings.btnSave.PerformClick()
+                       Updated = Project(1)
+                       Pick(Settings, "Uždarytas cechas")
                        Settings.btnAach.PerformClick()
                    End Sub)
 
         Assert.That(Archived, [Is].EqualTo("Uþdarytas cechas a a OA"))
-        Assert.That(Project(1), [Is].EqualTo("Uþdarytas cechas   OA"))
+        Assert.That(Updated, [Is].EqualTo("Uþdarytas cechas a a UC"))
+        Assert.That(Project(1), [Is].EqualTo("Uþdarytas cechas   UC"))
     End Sub
 
     <Test>
