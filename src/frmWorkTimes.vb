@@ -34,8 +34,8 @@ Public Class frmWorkTimes
         row = dtTypes.NewRow()
         row("id") = "3"
         row("name") = "Darbuotojai"
-        ' The table is edited twice with AcceptChanges between, so the rows in the view end up
-        ' with the bulk values as their current values.
+        ' A bulk edit changes the table twice with the grid's row edit ended between, so the rows
+        ' end up edited with the bulk values as their current values.
         dtTypes.Rows.Add(row)
 
         cmbObjectsType.DataSource = dtTypes.DefaultView
@@ -84,7 +84,10 @@ Public Class frmWorkTimes
         ' A toolbar click leaves the grid in its cell and row edit, so both are ended first.
         dgvObjects.EndEdit()
         BindingContext(dgvObjects.DataSource).EndCurrentEdit()
-        ' Only edited rows are in the view now, so the loop writes just those.
+        ' Only edited rows are in the view now, also those that a search hides, so the loop writes
+        ' just those.
+        Dim SearchFilter As String = dtObjects.DefaultView.RowFilter
+        dtObjects.DefaultView.RowFilter = ""
         dtObjects.DefaultView.RowStateFilter = DataViewRowState.ModifiedCurrent
         For i = 0 To dtObjects.DefaultView.Count - 1
             Dim reader As DataTable = ReadData(String.Format("select * from darbo_pradzia where objekto_tipas = '{0}' and objekto_id = '{1}' ",
@@ -100,30 +103,32 @@ Public Class frmWorkTimes
                                     dtObjects.DefaultView(i).Row("objekto_id"),
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("pradzia").ToString()),
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("leistinas_velavimas").ToString()),
-                                    MySqlHelper.EscapeString(IIf(CType(dtObjects.DefaultView(i).Row("gavejai"), String) = "N/A", "", dtObjects.DefaultView(i).Row("gavejai")).ToString())
+                                    MySqlHelper.EscapeString(IIf(dtObjects.DefaultView(i).Row("gavejai").ToString() = "N/A", "", dtObjects.DefaultView(i).Row("gavejai")).ToString())
                                     )
             Else
                 sql = String.Format("update darbo_pradzia set pradzia = '{0}', leistinas_velavimas = '{1}', gavejai = '{2}' where objekto_tipas = '{3}' and objekto_id = '{4}'",
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("pradzia").ToString()),
                                     MySqlHelper.EscapeString(dtObjects.DefaultView(i).Row("leistinas_velavimas").ToString()),
-                                    MySqlHelper.EscapeString(IIf(CType(dtObjects.DefaultView(i).Row("gavejai"), String) = "N/A", "", dtObjects.DefaultView(i).Row("gavejai")).ToString()),
+                                    MySqlHelper.EscapeString(IIf(dtObjects.DefaultView(i).Row("gavejai").ToString() = "N/A", "", dtObjects.DefaultView(i).Row("gavejai")).ToString()),
                                     PrevObjectType,
                                     dtObjects.DefaultView(i).Row("objekto_id")
                                     )
             End If
             ExecuteAction(sql)
         Next
-        ' Restoring the filter and accepting changes keeps the next save from writing these rows
+        ' Restoring the filters and accepting changes keeps the next save from writing these rows
         ' again.
         dtObjects.DefaultView.RowStateFilter = DataViewRowState.CurrentRows
+        dtObjects.DefaultView.RowFilter = SearchFilter
         dtObjects.AcceptChanges()
         MessageBox.Show("Duomenys Išsaugoti", ":)", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub btnSearch_Click(sender As Object, e As EventArgs) Handles btnSearch.Click
-        ' Single quotes are doubled so the search text stays inside the filter's string literal.
+        ' Single quotes are doubled so the search text stays inside the filter's string literal, and
+        ' the wildcards and brackets are bracketed so that they match as typed.
         dtObjects.DefaultView.RowFilter = String.Format("ObjectName like '%{0}%' or pradzia like '%{0}%' or leistinas_velavimas like '%{0}%' or gavejai like '%{0}%'",
-            txtSearch.Text.Replace("'", "''"))
+            System.Text.RegularExpressions.Regex.Replace(txtSearch.Text, "[\[\]*%]", "[$0]").Replace("'", "''"))
         tsslRecords.Text = dtObjects.DefaultView.Count
     End Sub
 
@@ -131,8 +136,10 @@ Public Class frmWorkTimes
         ' Pending edits are checked before initObjects replaces the table and loses them.
         If PrevObjectType <> CType(cmbObjectsType.SelectedValue, String) Then
             dtObjects.DefaultView.RowStateFilter = DataViewRowState.ModifiedCurrent
-            ' The new table has no row filter, so the old search text is cleared.
+            ' The new table has no row filter, so the old search text is cleared; the edits that it
+            ' hid are counted too.
             txtSearch.Text = String.Empty
+            dtObjects.DefaultView.RowFilter = String.Empty
             If dtObjects.DefaultView.Count > 0 Then
                 If MessageBox.Show("Yra neišsaugotų duomenų. Išsaugoti?", "?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     tsbSave_Click(tsbSave, New EventArgs())
@@ -154,23 +161,24 @@ Public Class frmWorkTimes
 
     Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         ChangeValues()
-        dtObjects.AcceptChanges()
+        BindingContext(dgvObjects.DataSource).EndCurrentEdit()
         ChangeValues()
     End Sub
     ''' <summary>
     ''' Changes only rows in the current view, so an active search limits the bulk edit to matching
-    ''' rows. An unchecked picker or blank recipients box leaves that column as it is.
+    ''' rows; they are taken before the change, which may drop them out of the search. An unchecked
+    ''' picker or blank recipients box leaves that column as it is.
     ''' </summary>
     Private Sub ChangeValues()
-        For i = 0 To dtObjects.DefaultView.Count - 1
+        For Each Row As DataRowView In dtObjects.DefaultView.Cast(Of DataRowView)().ToList()
             If dtpStartWork.Checked Then
-                dtObjects.DefaultView(i).Item("pradzia") = dtpStartWork.Value.ToString("HH:mm")
+                Row.Item("pradzia") = dtpStartWork.Value.ToString("HH:mm")
             End If
             If dtpLateTime.Checked Then
-                dtObjects.DefaultView(i).Item("leistinas_velavimas") = dtpLateTime.Value.ToString("HH:mm")
+                Row.Item("leistinas_velavimas") = dtpLateTime.Value.ToString("HH:mm")
             End If
             If Not String.IsNullOrWhiteSpace(txtReceivers.Text) Then
-                dtObjects.DefaultView(i).Item("gavejai") = txtReceivers.Text.Trim
+                Row.Item("gavejai") = txtReceivers.Text.Trim
             End If
         Next
 

@@ -48,26 +48,34 @@ Public Class WorkTimesTests
     <Test>
     Public Sub BulkAndCellEditsAreSavedAsInsertOrUpdate()
         InWorkTimes(Sub(Times)
-                        Times.txtSearch.Text = "Proj"
+                        ' The bulk edit takes Projektas B and Senas objektas out of the search.
+                        Times.txtSearch.Text = "N/A"
                         Times.btnSearch.PerformClick()
                         Dim StartWork As DateTimePicker = CType(Times.Controls.Find("dtpStartWork", True)(0), DateTimePicker)
                         StartWork.Checked = True
                         StartWork.Value = Date.Today.AddHours(9.5)
+                        Times.txtReceivers.Text = "x@y.lt"
                         Times.btnEdit.PerformClick()
                         Times.txtSearch.Text = ""
                         Times.btnSearch.PerformClick()
-                        ' Text that is no time typed into Projektas B's lateness and the cell left;
-                        ' Objektas A's typed and saved straight from its cell.
-                        Times.dgvObjects.CurrentCell = Times.dgvObjects.Rows(1).Cells("LateTime")
+                        ' Text that is no time typed into Objektas A's lateness and the cell left;
+                        ' its recipients emptied, as the grid stores an emptied cell.
+                        Times.dgvObjects.CurrentCell = Times.dgvObjects.Rows(0).Cells("LateTime")
                         Times.dgvObjects.BeginEdit(True)
                         Times.dgvObjects.EditingControl.Text = "25:00"
+                        Times.dgvObjects.CurrentCell = Times.dgvObjects.Rows(1).Cells("ObjectName")
+                        CType(Times.dgvObjects.DataSource, DataView)(0)("gavejai") = DBNull.Value
+                        ' A search hides those edits; Senas objektas's typed and saved straight
+                        ' from its cell.
+                        Times.txtSearch.Text = "Senas"
+                        Times.btnSearch.PerformClick()
                         Times.dgvObjects.CurrentCell = Times.dgvObjects.Rows(0).Cells("LateTime")
                         Times.dgvObjects.BeginEdit(True)
                         Times.dgvObjects.EditingControl.Text = "0:30"
                         Times.tsbSave.PerformClick()
                     End Sub)
 
-        Assert.That(Stored(), [Is].EqualTo({"1|1|08:00|00:30|a@b.lt", "1|2|09:30|00:00|"}))
+        Assert.That(Stored(), [Is].EqualTo({"1|1|08:00|00:15|", "1|2|09:30|00:00|x@y.lt", "1|3|09:30|00:30|x@y.lt"}))
         Assert.That(Messages, [Is].EqualTo({":)"}))
     End Sub
 
@@ -90,6 +98,9 @@ Public Class WorkTimesTests
     Public Sub ChangingTypeOffersToSaveEdits()
         InWorkTimes(Sub(Times)
                         CType(Times.dgvObjects.DataSource, DataView)(1)("pradzia") = "07:00"
+                        ' The edit is hidden by a search, and still offered.
+                        Times.txtSearch.Text = "Objektas"
+                        Times.btnSearch.PerformClick()
                         Times.cmbObjectsType.SelectedIndex = 1
                     End Sub)
 
