@@ -78,6 +78,13 @@ Public Class frmDataCheck
 
     Private Sub CheckCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
 
+        ' A cancelled or failed check has no result: the window is freed and a failure is shown.
+        If e.Cancelled OrElse e.Error IsNot Nothing Then
+            SetControls(False)
+            If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message, ":(", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+
         Dim Result As DataTable = e.Result
 
         dgvData.DataSource = Result.DefaultView
@@ -182,10 +189,11 @@ Public Class frmDataCheck
         If doRowProcessor IsNot Nothing Then
             Loader.LoadPraejimoKontroleData(ControlDataConnString, doRowProcessor, SelectedIDs, New ProgressChangedEventHandler(AddressOf ShowProgress), New RunWorkerCompletedEventHandler(AddressOf CheckCompleted), True, True)
 
+            ' The refresh keeps the window busy until its check completes.
             tsbRefresh_Click(tsbRefresh, New EventArgs)
+        Else
+            SetControls(False)
         End If
-
-        SetControls(False)
 
     End Sub
 

@@ -55,6 +55,24 @@ Public Class DataCheckTests
     End Sub
 
     <Test>
+    Public Sub FailedCheckIsShownAndFreesTheWindow()
+        Dim Free As Boolean = False
+        Try
+            InCheck(Sub(Check)
+                        Exec("rename table sys_event_log to sys_event_log_old", W701s)
+                        Check.tsbRefresh.PerformClick()
+                        WaitFor(Function() Messages.Count > 0)
+                        Free = Check.tsbRefresh.Enabled And Check.tsbLoadData.Enabled
+                    End Sub)
+        Finally
+            Exec("rename table sys_event_log_old to sys_event_log", W701s)
+        End Try
+
+        Assert.That(Messages, [Is].EqualTo({":("}))
+        Assert.That(Free, [Is].True)
+    End Sub
+
+    <Test>
     Public Sub ClosingDuringCheckCancelsIt()
         Dim Window As frmDataCheck = Nothing
         InCheck(Sub(Check)
