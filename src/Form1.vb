@@ -12,10 +12,8 @@ Public Class Form1
     Public ConnectionString As String = "server=db.example;database=registras;uid=registras;Password=<password>;"
     Public DatabaseConnectionString As String
     Dim sql As String
-    Dim d As Integer
     Dim ds As New DataSet
     Dim VELRORO_COMPANY As String
-    Dim pasileido As Boolean = False
     Public picName As String
 
     ''' <summary>
@@ -196,9 +194,6 @@ Public Class Form1
             End Using
         End Using
 
-        Dim x1, x2, x3, x4 As String
-        Vsql = ""
-
         ' Passes without a card UID are skipped. Date and time come back as separate text fields.
         ' The last handled id is left out; the new highest id is included.
         Vsql = "select date_format(c_event_date_time, '%Y-%m-%d') as datute, date_format(c_event_date_time, '%H:%i:%s') as laikas, c_door, c_card_uid from sys_event_log WHERE (id > @app and id <= @pab) and c_card_uid <> ''"
@@ -211,11 +206,7 @@ Public Class Form1
                 Using rdr As MySqlDataReader = cmd.ExecuteReader()
                     If rdr.Read Then
                         Do
-                            x1 = Mid(rdr("datute").ToString(), 1, 10)
-                            x2 = rdr("laikas").ToString()
-                            x3 = rdr("c_door").ToString()
-                            x4 = rdr("c_card_uid").ToString()
-                            darb_tik(x4, x1, x2, x3)
+                            darb_tik(rdr("c_card_uid").ToString(), Mid(rdr("datute").ToString(), 1, 10), rdr("laikas").ToString(), rdr("c_door").ToString())
                         Loop While rdr.Read
                     End If
                 End Using
@@ -227,20 +218,20 @@ Public Class Form1
         Dim darsql As String
         Dim dar As String = ""
 
-        Dim red As String()
+        Dim parts As String()
         ' Each part is padded to four hex digits, so a part below 4096 keeps its leading zeros. A
-        ' UID without a colon throws at red(1).
-        red = darb.Split(":"c)
+        ' UID without a colon throws at parts(1).
+        parts = darb.Split(":"c)
         ' The card UID arrives as two decimal numbers split by a colon. Each becomes hex and the
         ' four bytes are laid out in reverse. Example "4660:22136": Hex gives "1234" and "5678",
         ' f4 becomes "78563412", which is 2018915346. That decimal text is matched against
         ' dar.dasm and stored in redagavimas.
-        Dim min1 As String = Hex(Convert.ToInt32(red(0).Trim)).PadLeft(4, "0"c)
-        Dim min2 As String = Hex(Convert.ToInt32(red(1).Trim)).PadLeft(4, "0"c)
-        Dim f1 As String = Mid(min1, 1, 2)
-        Dim f2 As String = Mid(min1, 3, 2)
-        Dim f3 As String = Mid(min2, 1, 2)
-        Dim f4 As String = Mid(min2, 3, 2) & f3 & f2 & f1
+        Dim hexHigh As String = Hex(Convert.ToInt32(parts(0).Trim)).PadLeft(4, "0"c)
+        Dim hexLow As String = Hex(Convert.ToInt32(parts(1).Trim)).PadLeft(4, "0"c)
+        Dim f1 As String = Mid(hexHigh, 1, 2)
+        Dim f2 As String = Mid(hexHigh, 3, 2)
+        Dim f3 As String = Mid(hexLow, 1, 2)
+        Dim f4 As String = Mid(hexLow, 3, 2) & f3 & f2 & f1
         Dim decimalKortele As Long = CLng(HexToDecimal(f4))
 
         ' The match is by exact decimal text, and the last matching entry wins.
@@ -251,7 +242,6 @@ Public Class Form1
         Next
 
         'jei nerado atitikimo, ikeliamas naujas
-        darsql = ""
         ' Cards with no dar match are saved with darid 0 and the card number in redagavimas.
         ' load_info later shows that number in place of a name.
         If dar = "" Then
@@ -323,7 +313,6 @@ Public Class Form1
         ' The query is logged on each refresh. The fragment appears only as @frag.
         Log.WriteLogToFile(Me.LogFileFullName, "SQL: " + sql, Nothing, "=====================================" & vbLf & "{0}" & vbLf & "=====================================" & vbLf, "|===================================|")
 
-        eil = 0
         Using cn As New MySqlConnection(Me.ConnectionString)
             Using cmd As New MySqlCommand(sql, cn)
                 cmd.Parameters.AddWithValue("@frag", searchFragment)
@@ -364,7 +353,7 @@ Public Class Form1
                             ' With N = 2 and a previous time of 08:00:00, the window runs from
                             ' 07:58:00 to 08:02:00, both ends included.
                             Dim minTime As TimeSpan = prevTime.Add(New TimeSpan(0, -1 * Convert.ToInt32(Me.nudDupDiff.Value), 0))
-                            Dim maxTime As TimeSpan = prevTime.Add(New TimeSpan(0, 1 * Convert.ToInt32(Me.nudDupDiff.Value), 0))
+                            Dim maxTime As TimeSpan = prevTime.Add(New TimeSpan(0, Convert.ToInt32(Me.nudDupDiff.Value), 0))
 
                             If tt >= minTime And tt <= maxTime Then
                                 'Bandome rasti ir iskelti pvz duplicates
@@ -478,7 +467,6 @@ Public Class Form1
     End Sub
 
     Private Sub NustatymaiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NustatymaiToolStripMenuItem.Click
-        Dim Forma As Nustatymai = New Nustatymai
         ' After the settings dialog closes, the object list is reloaded.
         Nustatymai.ShowDialog(Me)
         load_object()
@@ -660,8 +648,8 @@ Public Class Form1
         Dim vertScrollBarWidth As Integer = If((senderComboBox.Items.Count > senderComboBox.MaxDropDownItems), SystemInformation.VerticalScrollBarWidth, 0)
         Dim newWidth As Integer
 
-        For i As Integer = 0 To DirectCast(sender, System.Windows.Forms.ComboBox).Items.Count - 1
-            Dim s As String = DirectCast(sender, System.Windows.Forms.ComboBox).GetItemText(DirectCast(sender, System.Windows.Forms.ComboBox).Items(i))
+        For i As Integer = 0 To senderComboBox.Items.Count - 1
+            Dim s As String = senderComboBox.GetItemText(senderComboBox.Items(i))
             newWidth = CInt(g.MeasureString(s, itemFont).Width) + vertScrollBarWidth
             If maxWidth < newWidth Then
                 maxWidth = newWidth
@@ -748,7 +736,7 @@ Public Class Form1
         ' on each export, in the system ANSI code page.
         Dim strFilePath As String = Application.StartupPath & "/exp.xls"
 
-        Dim swExportal As New System.IO.StreamWriter(System.IO.File.Create(strFilePath), System.Text.Encoding.Default)
+        Dim swExport As New System.IO.StreamWriter(System.IO.File.Create(strFilePath), System.Text.Encoding.Default)
 
         Dim drow As DataRow
         Dim stOutput As String = String.Empty
@@ -758,8 +746,8 @@ Public Class Form1
             stOutput += ds.Tables(0).Columns(i).Caption & Chr(9)
         Next
         stOutput += vbCrLf
-        swExportal.Write(stOutput)
-        swExportal.Flush()
+        swExport.Write(stOutput)
+        swExport.Flush()
 
         For Each drow In ds.Tables(0).Rows
             stOutput = ""
@@ -767,10 +755,10 @@ Public Class Form1
                 stOutput += drow(i).ToString() & Chr(9)
             Next
             stOutput += vbCrLf
-            swExportal.Write(stOutput)
-            swExportal.Flush()
+            swExport.Write(stOutput)
+            swExport.Flush()
         Next
-        swExportal.Close()
+        swExport.Close()
         Dim iResult As Integer = MsgBox("Išeksportuota sėkmingai. Ar norite atidaryti?", MsgBoxStyle.YesNo, "Eksportas")
         If iResult = vbYes Then
             Process.Start(strFilePath)
@@ -791,7 +779,6 @@ Public Class Form1
             dataColumn1 = New DataColumn(dgvc.HeaderText)
             ds.Tables("Invoices").Columns.Add(dataColumn1)
         Next
-        Dim header As Integer = dgv.Columns.Count - 1
 
         Dim dr As DataRow
         For i As Integer = 0 To dgv.Rows.Count - 1
