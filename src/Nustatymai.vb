@@ -11,8 +11,8 @@ Public Class Nustatymai
     ''' </summary>
     Dim redagavimas As Boolean
 
-    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
-        Me.close()
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -43,11 +43,11 @@ Public Class Nustatymai
         ' here.
         dg2.Rows.Clear()
 
-        Dim sql_workers As String
-        sql_workers = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation  " &
+        Dim sql_projects As String
+        sql_projects = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation  " &
                         "from uz_proj where uzid is null and isejimas<>'a' and proj_pavad <> ''"
         Using SConn = New MySqlConnection(Form1.ConnectionString)
-            Using SCommand = New MySqlCommand(sql_workers, SConn)
+            Using SCommand = New MySqlCommand(sql_projects, SConn)
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
 
@@ -77,11 +77,11 @@ Public Class Nustatymai
         End Using
 
         'rodys tik aktyvius projektus
-        sql_workers = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation " &
+        sql_projects = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation " &
                         "from uz_proj inner join uz on uz.uzid=uz_proj.uzid " &
                         "where uz.del_date is null and sut_dt is not null and isejimas<>'a' and proj_pavad <> ''"
         Using SConn = New MySqlConnection(Form1.ConnectionString)
-            Using SCommand = New MySqlCommand(sql_workers, SConn)
+            Using SCommand = New MySqlCommand(sql_projects, SConn)
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
 
@@ -107,10 +107,10 @@ Public Class Nustatymai
 
         'rodys visus archyvuotus
         If chkShowArchive.Checked = True Then
-            sql_workers = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation " &
+            sql_projects = "SELECT proj_id, proj_pavad, isejimas, iejimas, proj_pavad_t, spec_poz, ifnull(GPSCoords,'') as GPSCoords, ifnull(Deviation,0) as Deviation " &
                             "from uz_proj where isejimas='a' and iejimas='a' and proj_pavad <> ''"
             Using SConn = New MySqlConnection(Form1.ConnectionString)
-                Using SCommand = New MySqlCommand(sql_workers, SConn)
+                Using SCommand = New MySqlCommand(sql_projects, SConn)
                     SConn.Open()
                     Using reader = SCommand.ExecuteReader
 
@@ -148,7 +148,7 @@ Public Class Nustatymai
     End Function
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        Dim pslpt_sql As String
+        Dim sql As String
 
         If txtFullName.Text = "" Then Exit Sub
 
@@ -190,21 +190,21 @@ Public Class Nustatymai
         ' behaviour.
         If Me.btnSave.Text = "Atnaujinti" Then
             If redagavimas = True Then
-                pslpt_sql = "UPDATE uz_proj SET proj_pavad='" & SqlText(DBStorage.RCharc(Me.txtFullName.Text)) & "', isejimas='" & SqlText(If(Me.txtExit.Text = "---", "a", Me.txtExit.Text)) & "', iejimas='" & SqlText(If(Me.txtEntry.Text = "---", "a", Me.txtEntry.Text)) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
-                DBStorage.ExecuteAction(pslpt_sql)
+                sql = "UPDATE uz_proj SET proj_pavad='" & SqlText(DBStorage.RCharc(Me.txtFullName.Text)) & "', isejimas='" & SqlText(If(Me.txtExit.Text = "---", "a", Me.txtExit.Text)) & "', iejimas='" & SqlText(If(Me.txtEntry.Text = "---", "a", Me.txtEntry.Text)) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
+                DBStorage.ExecuteAction(sql)
             End If
 
             ' Project rows (Azure) keep their name, so this UPDATE leaves proj_pavad out.
             If redagavimas = False Then
-                pslpt_sql = "UPDATE uz_proj SET isejimas='" & SqlText(Me.txtExit.Text) & "', iejimas='" & SqlText(Me.txtEntry.Text) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
-                DBStorage.ExecuteAction(pslpt_sql)
+                sql = "UPDATE uz_proj SET isejimas='" & SqlText(Me.txtExit.Text) & "', iejimas='" & SqlText(Me.txtEntry.Text) & "', proj_pavad_t='" & SqlText(DBStorage.RCharc(Me.txtTrump.Text)) & "', spec_poz='" & checkrod & "', GPSCoords = '" & SqlText(Me.txtGPSCoords.Text) & "', GPSLatitude = '" & SqlText(gpsLatitude) & "', GPSLongitude = '" & SqlText(gpsLongitude) & "', Deviation = '" & deviationText & "' WHERE proj_id='" & main_proj_id & "'"
+                DBStorage.ExecuteAction(sql)
             End If
             MessageBox.Show("Atnaujinta!", ":)", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             ' A new row gets no uzid, so after reload it appears with the objects.
-            pslpt_sql = "INSERT INTO uz_proj (proj_pavad, iejimas, isejimas, proj_pavad_t, spec_poz,GPSCoords, GPSLatitude, GPSLongitude, Deviation) values(@proj_pavad, @iejimas, @isejimas, @proj_pavad_t, @spec_poz, @GPSCoords, @GPSLatitude, @GPSLongitude, @Deviation) "
+            sql = "INSERT INTO uz_proj (proj_pavad, iejimas, isejimas, proj_pavad_t, spec_poz,GPSCoords, GPSLatitude, GPSLongitude, Deviation) values(@proj_pavad, @iejimas, @isejimas, @proj_pavad_t, @spec_poz, @GPSCoords, @GPSLatitude, @GPSLongitude, @Deviation) "
             Using SConn = New MySqlConnection(Form1.ConnectionString)
-                Using SCommand = New MySqlCommand(pslpt_sql, SConn)
+                Using SCommand = New MySqlCommand(sql, SConn)
                     SCommand.Parameters.AddWithValue("@proj_pavad", DBStorage.RCharc(Me.txtFullName.Text))
                     SCommand.Parameters.AddWithValue("@iejimas", Me.txtEntry.Text)
                     SCommand.Parameters.AddWithValue("@isejimas", Me.txtExit.Text)
@@ -311,12 +311,12 @@ Public Class Nustatymai
 
     Private Sub btnArchyvas_Click(sender As Object, e As EventArgs) Handles btnArchyvas.Click
         If txtFullName.Text = "" Then Exit Sub
-        Dim pslpt_sql As String
+        Dim sql As String
         ' Archiving sets both isejimas and iejimas to 'a'. That pair is what the archive query in
         ' load_proj matches. The name is also rewritten from the text box.
-        pslpt_sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='a', iejimas='a' WHERE proj_id='" & main_proj_id & "'"
+        sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='a', iejimas='a' WHERE proj_id='" & main_proj_id & "'"
         Using SConn = New MySqlConnection(Form1.ConnectionString)
-            Using SCommand = New MySqlCommand(pslpt_sql, SConn)
+            Using SCommand = New MySqlCommand(sql, SConn)
                 SCommand.Parameters.AddWithValue("@proj_pavad", DBStorage.RCharc(Me.txtFullName.Text))
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
@@ -329,12 +329,12 @@ Public Class Nustatymai
 
     Private Sub btnAach_Click(sender As Object, e As EventArgs) Handles btnAach.Click
         If txtFullName.Text = "" Then Exit Sub
-        Dim pslpt_sql As String
+        Dim sql As String
         ' Restoring clears entry and exit to ''. The row then shows again with the objects or
         ' projects, depending on uzid.
-        pslpt_sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='', iejimas='' WHERE proj_id='" & main_proj_id & "'"
+        sql = "UPDATE uz_proj SET proj_pavad=@proj_pavad, isejimas='', iejimas='' WHERE proj_id='" & main_proj_id & "'"
         Using SConn = New MySqlConnection(Form1.ConnectionString)
-            Using SCommand = New MySqlCommand(pslpt_sql, SConn)
+            Using SCommand = New MySqlCommand(sql, SConn)
                 SCommand.Parameters.AddWithValue("@proj_pavad", DBStorage.RCharc(Me.txtFullName.Text))
                 SConn.Open()
                 Using reader = SCommand.ExecuteReader
