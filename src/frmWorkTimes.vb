@@ -34,8 +34,6 @@ Public Class frmWorkTimes
         row = dtTypes.NewRow()
         row("id") = "3"
         row("name") = "Darbuotojai"
-        ' A bulk edit changes the table twice with the grid's row edit ended between, so the rows
-        ' end up edited with the bulk values as their current values.
         dtTypes.Rows.Add(row)
 
         cmbObjectsType.DataSource = dtTypes.DefaultView
@@ -43,7 +41,7 @@ Public Class frmWorkTimes
     End Sub
     Private Sub initObjects(ObjectType As Char)
         Dim ObjectNameText = "proj_pavad"
-        Dim Additions = "uz_proj"
+        Dim FromText = "uz_proj"
         Dim ObjectIDText = "uz_proj.proj_id"
         Dim ObjectIDInnerTextWorkTimes = "proj_id"
         Dim ObjectNames As List(Of String) = New List(Of String)
@@ -54,13 +52,13 @@ Public Class frmWorkTimes
 
             Case "2"
                 ObjectNameText = "pnam"
-                Additions = "pad inner join pad_zodynas on pad_zodynas.padzid = pad.paid_v and pad.del_date is null "
+                FromText = "pad inner join pad_zodynas on pad_zodynas.padzid = pad.paid_v and pad.del_date is null "
                 ObjectIDText = "pad.paid"
                 ObjectIDInnerTextWorkTimes = "paid"
 
             Case "3"
                 ObjectNameText = "concat(d_pav,' ',d_var)"
-                Additions = "dar"
+                FromText = "dar"
                 ObjectIDText = "dar.darid"
                 ObjectIDInnerTextWorkTimes = "darid"
                 groupRestriction = " and dar.del_date is null "
@@ -73,7 +71,7 @@ Public Class frmWorkTimes
                                          ifnull(TIME_FORMAT(leistinas_velavimas, '%H:%i'),'00:00') as leistinas_velavimas, ifnull(gavejai,'N/A') as gavejai 
                                          from {1} 
                                          {2}                                
-                                         where {0} <> '' {4} order by {0}", ObjectNameText, Additions, innerText, ObjectIDInnerTextWorkTimes, groupRestriction), "Result")
+                                         where {0} <> '' {4} order by {0}", ObjectNameText, FromText, innerText, ObjectIDInnerTextWorkTimes, groupRestriction), "Result")
         ObjectNames.Add("ObjectName")
         CorrectData(dtObjects, ObjectNames, False, True)
         dgvObjects.DataSource = dtObjects.DefaultView
@@ -90,12 +88,12 @@ Public Class frmWorkTimes
         dtObjects.DefaultView.RowFilter = ""
         dtObjects.DefaultView.RowStateFilter = DataViewRowState.ModifiedCurrent
         For i = 0 To dtObjects.DefaultView.Count - 1
-            Dim reader As DataTable = ReadData(String.Format("select * from darbo_pradzia where objekto_tipas = '{0}' and objekto_id = '{1}' ",
+            Dim stored As DataTable = ReadData(String.Format("select * from darbo_pradzia where objekto_tipas = '{0}' and objekto_id = '{1}' ",
                                   PrevObjectType,
                                   dtObjects.DefaultView(i).Row("objekto_id")), "Result")
             Dim sql As String
             ' No stored row for this object yet, so insert; otherwise update it.
-            If reader.Rows.Count = 0 Then
+            If stored.Rows.Count = 0 Then
                 ' The query returns 'N/A' for missing recipients, so that text is stored as an
                 ' empty string.
                 sql = String.Format("insert into darbo_pradzia (objekto_tipas,objekto_id, pradzia, leistinas_velavimas, gavejai) values('{0}','{1}','{2}','{3}','{4}')",
@@ -153,13 +151,15 @@ Public Class frmWorkTimes
 
     Private Sub txtSearch_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSearch.KeyPress
         ' Enter runs the search the same way as the button.
-        If CType(e.KeyChar, String) = vbCr Then
+        If e.KeyChar = vbCr Then
             btnSearch_Click(btnSearch, New EventArgs())
         End If
     End Sub
 
 
     Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
+        ' The table is changed twice with the grid's row edit ended between, so the rows end up
+        ' edited with the bulk values as their current values.
         ChangeValues()
         BindingContext(dgvObjects.DataSource).EndCurrentEdit()
         ChangeValues()
