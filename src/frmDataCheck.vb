@@ -154,7 +154,7 @@ Public Class frmDataCheck
 
         ' e.RowIndex indexes the bound DataView, so the colour comes from that row's RowColor
         ' column.
-        style.BackColor = CType(CType(DirectCast(dgvData.DataSource, DataView)(e.RowIndex).Row("RowColor"), Object), Color)
+        style.BackColor = CType(DirectCast(dgvData.DataSource, DataView)(e.RowIndex).Row("RowColor"), Color)
 
     End Sub
 
@@ -239,10 +239,10 @@ Public Class frmDataCheck
     ''' callers keep their own.
     ''' </summary>
     Private Function ReadData(SQL As String) As DataTable
-        Dim Settings_OLD = DBStorage.ConnectionString
+        Dim OldConnectionString = DBStorage.ConnectionString
         DBStorage.ConnectionString = ControlDataConnString
         Dim Data = DBStorage.ReadData(SQL, "Result")
-        DBStorage.ConnectionString = Settings_OLD
+        DBStorage.ConnectionString = OldConnectionString
 
         Return Data
     End Function
@@ -272,9 +272,9 @@ Public Class frmDataCheck
 
             SQL = String.Format(SQL, SelectedIDs)
             ' This runs on the current DBStorage connection, not on ControlDataConnString.
-            Dim RowsEffected As Integer = DBStorage.ExecuteAction(SQL)
+            Dim RowsAffected As Integer = DBStorage.ExecuteAction(SQL)
 
-            MessageBox.Show(String.Format("Pašalinta eilučių: {0}", RowsEffected), ":)", MessageBoxButtons.OK,
+            MessageBox.Show(String.Format("Pašalinta eilučių: {0}", RowsAffected), ":)", MessageBoxButtons.OK,
                             MessageBoxIcon.Information)
 
             tsbRefresh_Click(tsbRefresh, New EventArgs)
